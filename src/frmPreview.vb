@@ -80,6 +80,7 @@ Public Class frmPreview
         End If
 
         PrinterSelector.Dispose()
+        printPreviewControl1.Document.PrinterSettings.PrinterName = PrinterSelector.PrinterName
 
         ' This public item's check mark tells whoever reads it after closing that printing was
         ' chosen; a cancelled printer dialog leaves it unchecked.

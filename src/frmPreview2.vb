@@ -144,6 +144,7 @@ Public Class frmPreview2
         Dim myPaperSize As Printing.PaperSize
 
         myPaperKind = Printing.PaperKind.A4
+        printDocument2.PrinterSettings.PrinterName = dlg.PrinterName
 
         ' This uses the printer's own A4 entry. If the printer lists no A4 size, the default paper
         ' size is kept.
@@ -433,17 +434,21 @@ Public Class frmPreview2
     ''' <summary>
     ''' All drawing goes through these helpers. When printType is True (preview), coordinates are
     ''' used as given. When it is False (real print), the hard margin offset xd and yd is
-    ''' subtracted.
+    ''' subtracted. Text is added to a GraphicsPath at the font's size in millimetres and filled,
+    ''' because libgdiplus places DrawString text in device units whatever the PageUnit.
     ''' </summary>
     Private Sub DrawString(ByVal moji As String, _
         ByVal FontStyle As Font, ByVal ColorStyle As Brush, _
         ByVal Area As RectangleF, ByVal point As StringFormat, _
         ByVal e As Printing.PrintPageEventArgs)
+        Dim gp As New Drawing2D.GraphicsPath
         If printType = True Then
-            e.Graphics.DrawString(moji, FontStyle, ColorStyle, New RectangleF(Area.Left, Area.Top, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left, Area.Top, Area.Width, Area.Height), point)
         Else
-            e.Graphics.DrawString(moji, FontStyle, ColorStyle, New RectangleF(Area.Left - xd, Area.Top - yd, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - xd, Area.Top - yd, Area.Width, Area.Height), point)
         End If
+        e.Graphics.FillPath(ColorStyle, gp)
+        gp.Dispose()
     End Sub
 
     Private Sub FillEllipse(ByVal ColorStyle As SolidBrush, ByVal left As Single, _

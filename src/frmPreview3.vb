@@ -136,6 +136,7 @@ Public Class frmPreview3
         Dim paperKined As New PaperKind
 
         paperKined = PaperKind.A4
+        Me.printDocument2.PrinterSettings.PrinterName = pselect.PrinterName
 
         ' Takes the printer's A4 entry. If the printer lists none, its default paper size is kept.
         For Each ps In Me.printDocument2.PrinterSettings.PaperSizes
@@ -688,14 +689,18 @@ Public Class frmPreview3
 
     ''' <summary>
     ''' All draw helpers take page-corner coordinates in millimetres and subtract xd and yd when
-    ''' printType is False.
+    ''' printType is False. Text is added to a GraphicsPath at the font's size in millimetres and
+    ''' filled, because libgdiplus places DrawString text in device units whatever the PageUnit.
     ''' </summary>
     Private Sub DrawString(moji As String, FontStyle As Font, ColorStyle As Brush, Area As RectangleF, point As StringFormat, e As System.Drawing.Printing.PrintPageEventArgs)
+        Dim gp As New Drawing2D.GraphicsPath
         If Me.printType Then
-            e.Graphics.DrawString(moji, FontStyle, ColorStyle, New RectangleF(Area.Left, Area.Top, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left, Area.Top, Area.Width, Area.Height), point)
         Else
-            e.Graphics.DrawString(moji, FontStyle, ColorStyle, New RectangleF(Area.Left - Me.xd, Area.Top - Me.yd, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - Me.xd, Area.Top - Me.yd, Area.Width, Area.Height), point)
         End If
+        e.Graphics.FillPath(ColorStyle, gp)
+        gp.Dispose()
     End Sub
     Private Sub FillEllipse(ColorStyle As SolidBrush, left As Single, top As Single, width As Single, height As Single, e As System.Drawing.Printing.PrintPageEventArgs)
 

@@ -154,6 +154,7 @@ Public Class frmPreview4
             Dim x_kami As PaperKind '用紙種類
             x_kami = New Drawing.Printing.PaperKind
             x_kami = PaperKind.A4
+            printDocument2.PrinterSettings.PrinterName = PrinterSelectDialog.PrinterName
             Dim x_size As PaperSize '用紙のサイズ
             ' The loop keeps the last A4 entry the printer reports. With no A4 entry the paper
             ' size stays the printer default.
@@ -490,12 +491,17 @@ Public Class frmPreview4
     Private Sub DrawString(ByVal moji As String, ByVal FontStyle As Font, ByVal ColorStyle As Brush, ByVal Area As RectangleF, ByVal point As StringFormat, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         ' When printType is True the text is drawn at the given millimetre position. When it is
         ' False it is shifted left and up by the hard margins so the printed sheet matches the
-        ' preview. The other draw helpers follow the same rule.
+        ' preview. The other draw helpers follow the same rule. The text is added to a
+        ' GraphicsPath at the font's size in millimetres and filled, because libgdiplus places
+        ' DrawString text in device units whatever the PageUnit.
+        Dim gp As New Drawing2D.GraphicsPath
         If Me.printType = True Then
-            e.Graphics.DrawString(moji, FontStyle, ColorStyle, New RectangleF(Area.Left, Area.Top, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left, Area.Top, Area.Width, Area.Height), point)
         Else
-            e.Graphics.DrawString(moji, FontStyle, ColorStyle, New RectangleF(Area.Left - xd, Area.Top - yd, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - xd, Area.Top - yd, Area.Width, Area.Height), point)
         End If
+        e.Graphics.FillPath(ColorStyle, gp)
+        gp.Dispose()
     End Sub
 
 
