@@ -11,7 +11,8 @@ if [ -z "${DISPLAY:-}" ]; then
   sleep 2
 fi
 export LANG=ja_JP.UTF-8 MONO_IOMAP=all
-mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
+pkgs=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: *//')
+mono "${pkgs%/}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
   tests/bin/Debug/net48/Health.Tests.dll -parallel none 2>&1 | tee /tmp/health-tests.log
 rc=${PIPESTATUS[0]}
 [ -n "${xvfb:-}" ] && kill "$xvfb"
