@@ -10,7 +10,7 @@ if [ -z "${DISPLAY:-}" ]; then
   export DISPLAY=:99
   sleep 2
 fi
-export LANG=ja_JP.UTF-8 MONO_IOMAP=all
+export LANG=ja_JP.UTF-8
 pkgs=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: *//')
 mono "${pkgs%/}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
   tests/bin/Debug/net48/Health.Tests.dll -parallel none 2>&1 | tee /tmp/health-tests.log
