@@ -70,7 +70,7 @@ Public Class Class1
             New Date(2022, 11, 23),
             New Date(2023, 1, 1), New Date(2023, 1, 2), New Date(2023, 1, 9), New Date(2023, 2, 11), New Date(2023, 2, 23),
             New Date(2023, 3, 21), New Date(2023, 4, 29), New Date(2023, 5, 3), New Date(2023, 5, 4), New Date(2023, 5, 5),
-            New Date(2023, 7, 17), New Date(2023, 8, 11), New Date(2023, 9, 19), New Date(2023, 9, 23), New Date(2023, 10, 9),
+            New Date(2023, 7, 17), New Date(2023, 8, 11), New Date(2023, 9, 18), New Date(2023, 9, 23), New Date(2023, 10, 9),
             New Date(2023, 11, 3), New Date(2023, 11, 23),
             New Date(2024, 1, 1), New Date(2024, 1, 8), New Date(2024, 2, 11), New Date(2024, 2, 12), New Date(2024, 2, 23),
             New Date(2024, 3, 20), New Date(2024, 4, 29), New Date(2024, 5, 3), New Date(2024, 5, 4), New Date(2024, 5, 5),

@@ -18,6 +18,8 @@ Public Class Class1Tests
         Assert.True(cls.CheckDate(New Date(2025, 11, 24)))    '振替休日 (月曜日)
         Assert.False(cls.CheckDate(New Date(2025, 11, 1)))    '土曜日
         Assert.False(cls.CheckDate(New Date(2025, 11, 4)))    '平日
+        Assert.True(cls.CheckDate(New Date(2023, 9, 18)))     '敬老の日 (第3月曜日)
+        Assert.False(cls.CheckDate(New Date(2023, 9, 19)))    'その翌日
     End Sub
 
     <Fact>
