@@ -49,9 +49,9 @@ Public Class Graph1
         ' With a single month in the list, both buttons start disabled.
         If comboBox1.SelectedIndex = 0 Then BeforeButton.Enabled = False
         If comboBox1.SelectedIndex = comboBox1.Items.Count - 1 Then NextButton.Enabled = False
-        ' These are wired only after the list is filled and a month is selected, so a radio change
-        ' never redraws without a month. Each switch raises CheckedChanged on both buttons, so the
-        ' chart is drawn twice.
+        ' These are wired only after the list is filled, so Load never draws through them. With no
+        ' month selected a radio change draws nothing. Each switch raises CheckedChanged on both
+        ' buttons, so the chart is drawn twice.
         AddHandler Me.radioButton1.CheckedChanged, AddressOf comboBox1_SelectedIndexChanged
         AddHandler Me.radioButton2.CheckedChanged, AddressOf comboBox1_SelectedIndexChanged
 
@@ -106,14 +106,14 @@ Public Class Graph1
             If comboBox1.SelectedIndex = comboBox1.Items.Count - 1 Then NextButton.Enabled = False
         End If
         If e.Delta > 0 And BeforeButton.Enabled Then
-            If comboBox1.SelectedIndex <> 0 Then comboBox1.SelectedIndex -= 1
+            If comboBox1.SelectedIndex > 0 Then comboBox1.SelectedIndex -= 1
             If comboBox1.SelectedIndex <> comboBox1.Items.Count - 1 Then NextButton.Enabled = True
             If comboBox1.SelectedIndex = 0 Then BeforeButton.Enabled = False
         End If
     End Sub
 
     Private Sub BeforeButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BeforeButton.Click
-        If comboBox1.SelectedIndex <> 0 Then comboBox1.SelectedIndex -= 1
+        If comboBox1.SelectedIndex > 0 Then comboBox1.SelectedIndex -= 1
         If comboBox1.SelectedIndex <> comboBox1.Items.Count - 1 Then NextButton.Enabled = True
         ' Both statements after Then are conditional. Focus moves off the button that has just
         ' been disabled.
@@ -127,6 +127,8 @@ Public Class Graph1
     End Sub
 
     Private Sub comboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comboBox1.SelectedIndexChanged
+        ' With no month selected the text is empty and there is nothing to draw.
+        If comboBox1.SelectedIndex < 0 Then Return
         ' This relies on the fixed "yyyy年MM月" text built in SetComboBox: the year is at characters
         ' 0-3 and the month at 5-6.
         myear = Convert.ToInt16(comboBox1.Text.Substring(0, 4))

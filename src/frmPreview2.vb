@@ -38,7 +38,8 @@ Public Class frmPreview2
         Call SetComboBox2()
         ' The preview draws without margin offsets.
         printType = True
-        printPreviewControl1.Document = printDocument1
+        ' With no month in the range there is no page to preview.
+        If MaxPrintPage > 0 Then printPreviewControl1.Document = printDocument1
     End Sub
 
     '
@@ -112,6 +113,8 @@ Public Class frmPreview2
     ' メニューの印刷実行
     '
     Private Sub PrintToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PrintToolStripMenuItem.Click
+        ' With no month selected there is no month to print.
+        If comboBox1.SelectedIndex < 0 Then Return
         Dim dlg As New PrinterSelect
         dlg.ShowDialog(Me)
         ' On cancel, this returns before any control is disabled, so nothing needs restoring.
@@ -122,8 +125,8 @@ Public Class frmPreview2
         dlg.Dispose()
         Me.PrintToolStripMenuItem.Enabled = False
         Me.Cursor = Cursors.WaitCursor
-        ' Print runs synchronously, so the form is disabled until it returns and is then
-        ' re-enabled below.
+        ' Print runs synchronously, so the form is disabled until it returns or fails and is then
+        ' re-enabled in Finally. A failure is reported and the form stays open.
         Me.Enabled = False
 
         Dim myyear As Integer
@@ -163,10 +166,15 @@ Public Class frmPreview2
         printDocument2.PrintController = New Printing.StandardPrintController()
         ' This switches the helpers to margin-shifted coordinates before Print runs.
         printType = False
-        printDocument2.Print()
-        Me.Enabled = True
-        Me.Cursor = Cursors.Default
-        PrintToolStripMenuItem.Enabled = True
+        Try
+            printDocument2.Print()
+        Catch ex As Exception
+            MessageBox.Show("印刷できませんでした。" & vbCrLf & ex.Message, "印刷", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
+            PrintToolStripMenuItem.Enabled = True
+        End Try
     End Sub
 
     Private Sub SetComboBox()

@@ -26,13 +26,13 @@ Public Class frmPreview3
         MaxPrintPage = MaxPageCount()
         PrintingPage = 0
         ' There is one slot per month of the Startp to Endp range. If Startp's month is after
-        ' Endp's, MaxPrintPage is 0 and the array has no slot for the first page.
+        ' Endp's, MaxPrintPage is 0 and there is no page to preview.
         ReDim Preserve DataDate(MaxPrintPage - 1)
 
         SetComboBox2()
 
         Me.printType = True
-        Me.printPreviewControl1.Document = Me.printDocument1
+        If MaxPrintPage > 0 Then Me.printPreviewControl1.Document = Me.printDocument1
     End Sub
 
     ''' <summary>
@@ -98,6 +98,8 @@ Public Class frmPreview3
     End Sub
 
     Private Sub PrintToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrintToolStripMenuItem.Click
+        ' With no month selected there is no month to print.
+        If Me.comboBox1.SelectedIndex < 0 Then Return
 
         Dim pselect As New PrinterSelect()
         pselect.ShowDialog(Me)
@@ -108,7 +110,7 @@ Public Class frmPreview3
         pselect.Dispose()
 
         ' The form stays disabled while Print runs synchronously and is enabled again after it
-        ' returns.
+        ' returns or fails. A failure is reported and the form stays open.
         Me.PrintToolStripMenuItem.Enabled = False
         Me.Cursor = Cursors.WaitCursor
         Me.Enabled = False
@@ -160,12 +162,16 @@ Public Class frmPreview3
         ' default.
         Me.printDocument2.PrintController = New StandardPrintController()
         Me.printType = False
-        Me.printDocument2.Print()
+        Try
+            Me.printDocument2.Print()
+        Catch ex As Exception
+            MessageBox.Show("印刷できませんでした。" & vbCrLf & ex.Message, "印刷", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            Me.Enabled = True
+            Me.Cursor = Cursors.Default
 
-        Me.Enabled = True
-        Me.Cursor = Cursors.Default
-
-        Me.PrintToolStripMenuItem.Enabled = True
+            Me.PrintToolStripMenuItem.Enabled = True
+        End Try
 
     End Sub
 
@@ -422,7 +428,7 @@ Public Class frmPreview3
         yWidth = 90
         ' Column width stays 180/31 mm for every month, so shorter months get a narrower frame.
         ' For example, 28 days give 162.6 mm.
-        xPitch = xWidth / 31
+        xPitch = 5.903226
         Me.RectAngle(New Pen(Color.Black, 0.25), 15, 50, xPitch * pDay, yWidth, e)
 
         '縦の罫線

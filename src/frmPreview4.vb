@@ -40,8 +40,8 @@ Public Class frmPreview4
         Me.MaxPrintPage = MaxPageCount()
         Me.PrintingPage = 0
         ' The array gets one slot per month before SetComboBox2 fills it by index, so MaxPageCount
-        ' must run first. An empty range, with Endp before Startp, gives zero months and an empty
-        ' array.
+        ' must run first. An empty range, with Endp before Startp, gives zero months, an empty
+        ' array and no page to preview.
         ReDim Preserve Me.DataDate(Me.MaxPrintPage - 1)
 
         SetComboBox2()
@@ -49,7 +49,7 @@ Public Class frmPreview4
         printType = True
 
         '印刷プレビュー用ドキュメントデータの割り当て
-        Me.printPreviewControl1.Document = Me.printDocument1
+        If Me.MaxPrintPage > 0 Then Me.printPreviewControl1.Document = Me.printDocument1
     End Sub
 
     Private Sub frmPreview2_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
@@ -123,6 +123,9 @@ Public Class frmPreview4
     Private Sub PrintToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles PrintToolStripMenuItem.Click
 
+        ' With no month selected there is no month to print.
+        If comboBox1.SelectedIndex < 0 Then Exit Sub
+
         Dim PrinterSelectDialog As New PrinterSelect
 
         PrinterSelectDialog.ShowDialog(Me)
@@ -133,7 +136,8 @@ Public Class frmPreview4
             PrinterSelectDialog.Dispose()
 
             ' The menu item and the form stay disabled while the synchronous Print runs, so no
-            ' second job starts and the combo cannot change mid-job.
+            ' second job starts and the combo cannot change mid-job. A failure is reported, and
+            ' Finally enables them again.
             PrintToolStripMenuItem.Enabled = False
             Me.Cursor = Cursors.WaitCursor
             Me.Enabled = False
@@ -178,10 +182,15 @@ Public Class frmPreview4
             ' From here on every draw helper shifts by xd and yd.
             Me.printType = False
 
-            Me.printDocument2.Print()
-            Me.Enabled = True
-            Me.Cursor = Cursors.Default
-            PrintToolStripMenuItem.Enabled = True
+            Try
+                Me.printDocument2.Print()
+            Catch ex As Exception
+                MessageBox.Show("印刷できませんでした。" & vbCrLf & ex.Message, "印刷", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Finally
+                Me.Enabled = True
+                Me.Cursor = Cursors.Default
+                PrintToolStripMenuItem.Enabled = True
+            End Try
 
         End If
     End Sub
@@ -359,7 +368,7 @@ Public Class frmPreview4
         Dim mmonth As Integer
 
         ' Only the month selected in the combo is printed, always as one page. With nothing
-        ' selected the Text is empty and Substring throws.
+        ' selected the print menu returns before Print.
         myear = Convert.ToInt16(Me.comboBox1.Text.Substring(0, 4))
         mmonth = Convert.ToInt16(Me.comboBox1.Text.Substring(5, 2))
 

@@ -83,6 +83,62 @@ Public Class MainTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Graph1_WithNoMonthSelectedMovesOnlyForward()
+        Ui.Run(Sub()
+                   Using main As frmMain = MainWithSample()
+                       main.Currentp = New Date(2026, 1, 1)    '記録の範囲外の月
+                       WithWindow(Of Graph1)(
+                           Sub() Item(main, "GraphToolStripMenuItem").PerformClick(),
+                           Sub(g)
+                               Dim months = Ctl(Of ComboBox)(g, "comboBox1")
+                               Dim picture = Ctl(Of PictureBox)(g, "pictureBox1")
+                               Assert.Equal(-1, months.SelectedIndex)
+                               Ctl(Of Button)(g, "BeforeButton").PerformClick()
+                               picture.GetType().GetMethod("OnMouseWheel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(picture, {New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120)})
+                               Ctl(Of RadioButton)(g, "radioButton2").Checked = True
+                               Assert.Equal(-1, months.SelectedIndex)
+                               Ctl(Of Button)(g, "NextButton").PerformClick()
+                               Assert.Equal(0, months.SelectedIndex)
+                               Assert.NotNull(picture.Image)
+                           End Sub)
+                   End Using
+               End Sub)
+    End Sub
+
+    <Theory>
+    <InlineData("RecordPrintToolStripMenuItem", GetType(frmPreview2))>
+    <InlineData("GraphPrintToolStripMenuItem", GetType(frmPreview3))>
+    <InlineData("BlankPrintToolStripMenuItem", GetType(frmPreview4))>
+    Public Sub Previews_WithNoMonthShowAndPrintNothing(menu As String, window As Type)
+        Ui.Run(Sub()
+                   Using main As frmMain = MainWithSample()
+                       ' 基準日が範囲外なら月は選ばれず、印刷は何もしない (プリンタを聞かれたら OK)
+                       main.Currentp = New Date(2026, 1, 1)
+                       Dim ok As New Timer With {.Interval = 200}
+                       AddHandler ok.Tick, Sub() Application.OpenForms.OfType(Of PrinterSelect)().ToList().ForEach(Sub(d) Ctl(Of Button)(d, "OK_Button").PerformClick())
+                       WithWindow(Of Form)(
+                           Sub() Item(main, menu).PerformClick(),
+                           Sub(p)
+                               Assert.Equal(-1, Ctl(Of ComboBox)(p, "comboBox1").SelectedIndex)
+                               ok.Start()
+                               Item(p, "PrintToolStripMenuItem").PerformClick()
+                               ok.Dispose()
+                               Assert.True(p.Enabled)
+                           End Sub)
+                       ' 開始月が終了月より後なら月はなく、プレビューするページもない
+                       Dim empty As Object = Activator.CreateInstance(window)
+                       empty.Currentp = main.Endp
+                       empty.Startp = main.Endp.AddMonths(1)
+                       empty.Endp = main.Endp
+                       empty.Show(main)
+                       Assert.Equal(0, Ctl(Of ComboBox)(empty, "comboBox1").Items.Count)
+                       Assert.Null(Ctl(Of PrintPreviewControl)(empty, "printPreviewControl1").Document)
+                       empty.Close()
+                   End Using
+               End Sub)
+    End Sub
+
     <Theory>
     <InlineData("RecordPrintToolStripMenuItem", GetType(frmPreview2))>
     <InlineData("GraphPrintToolStripMenuItem", GetType(frmPreview3))>

@@ -26,6 +26,35 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub RecordTablePreview_ReportsAFailedPrintAndStaysUsable()
+        Ui.Run(Sub()
+                   Using main As frmMain = MainWithSample()
+                       WithWindow(Of frmPreview2)(
+                           Sub() Item(main, "RecordPrintToolStripMenuItem").PerformClick(),
+                           Sub(p)
+                               ' 数字でない測定値 (全角の３) で印刷が失敗する
+                               CType(Field(p, "dtData"), DataTable).Select("Date = #2025/11/01#")(0)("High1") = "13３"
+                               Dim shown As String = Nothing
+                               Dim box As New Timer With {.Interval = 200}
+                               AddHandler box.Tick, Sub()
+                                                        Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Visible AndAlso x IsNot p AndAlso x IsNot main AndAlso TypeOf x IsNot PrinterSelect)
+                                                        If f Is Nothing Then Return
+                                                        shown = f.Text
+                                                        f.Close()
+                                                    End Sub
+                               box.Start()
+                               Dim print = Item(p, "PrintToolStripMenuItem")
+                               AnswerPrinter(Sub() print.PerformClick(), "OK_Button")
+                               box.Dispose()
+                               Assert.Equal("印刷", shown)
+                               Assert.True(p.Enabled)
+                               Assert.True(print.Enabled)
+                           End Sub)
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DataListPreview_PrintsAfterOKAndStaysOpenOnCancel()
         Ui.Run(Sub()
                    Using main As frmMain = MainWithSample()

@@ -87,7 +87,8 @@ Module Ui
                                    Catch ex As Exception
                                        err = ex
                                    End Try
-                                   If f.Visible AndAlso f.DialogResult = DialogResult.None Then f.Close()
+                                   ' 失敗した確認が無効のまま残した画面も閉じる
+                                   If f.Visible AndAlso f.DialogResult = DialogResult.None Then f.Enabled = True : f.Close()
                                End Sub
         timer.Start()
         open()
