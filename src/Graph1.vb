@@ -408,7 +408,10 @@ Public Class Graph1
         dtformat.Dispose()
         p.Dispose()
         g.Dispose()
+        ' The previous month's bitmap is released once the new one is shown.
+        Dim oldImage As Image = pictureBox1.Image
         pictureBox1.Image = bmp
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         pictureBox1.Refresh()
         mousePointerDay = -1
     End Sub
