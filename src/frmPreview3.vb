@@ -428,7 +428,7 @@ Public Class frmPreview3
         yWidth = 90
         ' Column width stays 180/31 mm for every month, so shorter months get a narrower frame.
         ' For example, 28 days give 162.6 mm.
-        xPitch = 5.903226
+        xPitch = xWidth / 31
         Me.RectAngle(New Pen(Color.Black, 0.25), 15, 50, xPitch * pDay, yWidth, e)
 
         '縦の罫線
@@ -612,7 +612,7 @@ Public Class frmPreview3
 
         '縦横比1:2で名枠
 
-        xPitch = 5.903226
+        xPitch = xWidth / 31
         Me.RectAngle(New Pen(Color.Black, 0.25), 15, 170, xPitch * pDay, 90, e)
 
         '縦の罫線
