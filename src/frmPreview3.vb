@@ -10,7 +10,7 @@ Public Class frmPreview3
     Dim MaxPrintPage As Integer, PrintingPage As Integer
     Dim DataDate() As Long
 
-    Private Sub frmPreview2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmPreview3_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Replaces the designer zoom with fit-to-window, matching item 1 being checked at start.
         Me.printPreviewControl1.AutoZoom = True
 
@@ -39,12 +39,12 @@ Public Class frmPreview3
     ''' The owner is hidden once this form is shown and restored here, so the form must be opened
     ''' with an Owner.
     ''' </summary>
-    Private Sub frmPreview2_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmPreview3_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Me.Owner.Show()
         Me.Owner.Refresh()
     End Sub
 
-    Private Sub frmPreview2_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub frmPreview3_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Me.Owner.Hide()
     End Sub
 

@@ -32,7 +32,7 @@ Public Class frmPreview4
     Private DataDate() As Long
     '--------------------------------------------------------------------------------
     'Formイベント処理
-    Private Sub frmPreview2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPreview4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         '自動拡大モード
         Me.printPreviewControl1.AutoZoom = True
@@ -52,14 +52,14 @@ Public Class frmPreview4
         If Me.MaxPrintPage > 0 Then Me.printPreviewControl1.Document = Me.printDocument1
     End Sub
 
-    Private Sub frmPreview2_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmPreview4_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' The owner was hidden in Shown and is shown again here, so this form must be opened with
         ' an owner.
         Me.Owner.Show()
         Me.Owner.Refresh()
     End Sub
 
-    Private Sub frmPreview2_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
+    Private Sub frmPreview4_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
         Me.Owner.Hide()
     End Sub
 
