@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' Fills the labels from the assembly attributes on every load, replacing the designer placeholder
 ''' texts.
@@ -7,12 +5,6 @@ Imports System.IO
 Public NotInheritable Class AboutBox1
 
     Private Sub AboutBox1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' アセンブリ情報のセットアップ
-        If My.Application.Info.Title <> "" Then
-        Else
-            Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
-        End If
-
         ' テキストをダイアログに書き込む
         labelProductName.Text = My.Application.Info.ProductName                     '   製品名
         labelVersion.Text = String.Format("バージョン {0}", My.Application.Info.Version.ToString)  '   バージョン

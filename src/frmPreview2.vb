@@ -143,16 +143,14 @@ Public Class frmPreview2
         dtView.RowFilter = "Date >= #" + tmpDate + "1# and Date <= #" + tmpDate + mydays.ToString() + "#"
         dtView.Sort = "Date ASC"
 
-        Dim myPaperKind As Printing.PaperKind = New Printing.PaperKind
         Dim myPaperSize As Printing.PaperSize
 
-        myPaperKind = Printing.PaperKind.A4
         printDocument2.PrinterSettings.PrinterName = dlg.PrinterName
 
         ' This uses the printer's own A4 entry. If the printer lists no A4 size, the default paper
         ' size is kept.
         For Each myPaperSize In printDocument2.PrinterSettings.PaperSizes
-            If myPaperSize.Kind = myPaperKind Then printDocument2.DefaultPageSettings.PaperSize = myPaperSize
+            If myPaperSize.Kind = Printing.PaperKind.A4 Then printDocument2.DefaultPageSettings.PaperSize = myPaperSize
         Next
 
         printDocument2.DefaultPageSettings.Landscape = False
@@ -180,8 +178,6 @@ Public Class frmPreview2
     Private Sub SetComboBox()
         Dim maxmonth As Integer
         Dim minmonth As Integer
-        Dim cyear As Integer = Me.Currentp.Year
-        Dim cmonth As Integer = Me.Currentp.Month
         Dim i As Integer = 0
         For j As Integer = Endp.Year To Startp.Year Step -1
             If j = Endp.Year Then
@@ -197,7 +193,6 @@ Public Class frmPreview2
             For k As Integer = maxmonth To minmonth Step -1
                 DataDate(i) = j * 100 + k
                 comboBox1.Items.Add(j.ToString("0000") + "年" + k.ToString("00") + "月")
-                Dim b As Boolean = CBool(j = cyear And k = cmonth)
                 i += 1
             Next
         Next
@@ -269,7 +264,7 @@ Public Class frmPreview2
         Dim mymonth As Integer
         ' DataDate holds year*100+month. For example, 202405 splits into 2024 and 5.
         myyear = CInt(Math.Floor(DataDate(PrintingPage) / 100))
-        mymonth = CInt(Math.Floor(DataDate(PrintingPage) Mod 100))
+        mymonth = CInt(DataDate(PrintingPage) Mod 100)
         Call PrintOnePage(sender, e, myyear, mymonth)
         PrintingPage += 1
         ' PrintingPage walks DataDate in the same order as the combo box, so preview page n is the
@@ -451,7 +446,7 @@ Public Class frmPreview2
         ByVal e As Printing.PrintPageEventArgs)
         Dim gp As New Drawing2D.GraphicsPath
         If printType = True Then
-            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left, Area.Top, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, Area, point)
         Else
             gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - xd, Area.Top - yd, Area.Width, Area.Height), point)
         End If

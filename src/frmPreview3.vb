@@ -135,14 +135,12 @@ Public Class frmPreview3
         Me.dtView.Sort = "Date ASC"
 
         Dim ps As PaperSize
-        Dim paperKined As New PaperKind
 
-        paperKined = PaperKind.A4
         Me.printDocument2.PrinterSettings.PrinterName = pselect.PrinterName
 
         ' Takes the printer's A4 entry. If the printer lists none, its default paper size is kept.
         For Each ps In Me.printDocument2.PrinterSettings.PaperSizes
-            If ps.Kind = paperKined Then
+            If ps.Kind = PaperKind.A4 Then
                 Me.printDocument2.DefaultPageSettings.PaperSize = ps
             End If
         Next
@@ -177,10 +175,6 @@ Public Class frmPreview3
 
     Private Sub SetComboBox()
         Dim startMonth, endMonth As Integer
-        Dim curYear, curMonth As Integer
-
-        curYear = Me.Currentp.Year
-        curMonth = Me.Currentp.Month
         Dim i As Integer = 0
         For pyear As Integer = Me.Endp.Year To Me.Startp.Year Step -1
             If pyear = Me.Endp.Year Then
@@ -196,9 +190,6 @@ Public Class frmPreview3
             For pmonth As Integer = endMonth To startMonth Step -1
                 Me.DataDate(i) = pyear * 100 + pmonth
                 Me.comboBox1.Items.Add(pyear.ToString("0000") & "年" & pmonth.ToString("00") & "月")
-                If pyear = curYear And pmonth = curMonth Then
-                    Dim j As Integer = i
-                End If
                 i += 1
             Next
         Next
@@ -271,7 +262,7 @@ Public Class frmPreview3
 
         ' DataDate holds year x 100 + month, so 202403 gives 2024 and 3.
         myear = Math.Floor(Me.DataDate(Me.PrintingPage) / 100)
-        mmonth = Math.Floor(Me.DataDate(Me.PrintingPage) Mod 100)
+        mmonth = Me.DataDate(Me.PrintingPage) Mod 100
 
         PrintOnePage(sender, e, myear, mmonth)
 
@@ -411,10 +402,6 @@ Public Class frmPreview3
         '血圧のグラフを描く
 
         '枠の描画
-
-        Dim strFormat As New StringFormat()
-        strFormat.Alignment = StringAlignment.Center
-        strFormat.LineAlignment = StringAlignment.Center
 
         ' 枠描画用のペン
         dotPen = New Pen(Color.Black, 0.25)
@@ -603,9 +590,6 @@ Public Class frmPreview3
 
         '枠の描画
 
-        strFormat.Alignment = StringAlignment.Center
-        strFormat.LineAlignment = StringAlignment.Center
-
         ' 枠描画用のペン
         dotPen = New Pen(Color.Black, 0.25)
         dotPen.DashStyle = Drawing2D.DashStyle.Dot
@@ -690,7 +674,6 @@ Public Class frmPreview3
         End If
 
         stringF.Dispose()
-        strFormat.Dispose()
     End Sub
 
     ''' <summary>
@@ -701,7 +684,7 @@ Public Class frmPreview3
     Private Sub DrawString(moji As String, FontStyle As Font, ColorStyle As Brush, Area As RectangleF, point As StringFormat, e As System.Drawing.Printing.PrintPageEventArgs)
         Dim gp As New Drawing2D.GraphicsPath
         If Me.printType Then
-            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left, Area.Top, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, Area, point)
         Else
             gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - Me.xd, Area.Top - Me.yd, Area.Width, Area.Height), point)
         End If

@@ -142,28 +142,13 @@ Public Class frmPreview4
             Me.Cursor = Cursors.WaitCursor
             Me.Enabled = False
 
-            Dim clsH As New Class1
-            Dim Dummy As Integer
-            Dim Dummy2 As Integer
-            Dim ytate As Integer
-
-            ' The combo text is "yyyy年MM月": the year is chars 0–3, index 4 is 年, so the month is
-            ' chars 5–6.
-            Dummy = Convert.ToInt16(Me.comboBox1.Text.Substring(0, 4))
-            Dummy2 = Convert.ToInt16(Me.comboBox1.Text.Substring(5, 2))
-
-            ytate = clsH.MaxDays(Dummy, Dummy2)
-
             'A4の縦向き印刷
-            Dim x_kami As PaperKind '用紙種類
-            x_kami = New Drawing.Printing.PaperKind
-            x_kami = PaperKind.A4
             printDocument2.PrinterSettings.PrinterName = PrinterSelectDialog.PrinterName
             Dim x_size As PaperSize '用紙のサイズ
             ' The loop keeps the last A4 entry the printer reports. With no A4 entry the paper
             ' size stays the printer default.
             For Each x_size In printDocument2.PrinterSettings.PaperSizes
-                If x_size.Kind = x_kami Then
+                If x_size.Kind = PaperKind.A4 Then
                     printDocument2.DefaultPageSettings.PaperSize = x_size
                 End If
             Next
@@ -210,7 +195,6 @@ Public Class frmPreview4
 
         Dim i As Integer
         Dim tuki As Integer
-        Dim Dummy As String
 
         Cy = Currentp.Year
         Cm = Currentp.Month
@@ -233,8 +217,7 @@ Public Class frmPreview4
                 '日付を保存(後で印刷するため)
                 Me.DataDate(tuki) = y * 100 + i
                 'コンボボックスの表示
-                Dummy = y.ToString("0000") & "年" & i.ToString("00") & "月"
-                comboBox1.Items.Add(Dummy)
+                comboBox1.Items.Add(y.ToString("0000") & "年" & i.ToString("00") & "月")
                 If y = Cy And i = Cm Then
                     '指定された表示年月
                 Else
@@ -258,7 +241,6 @@ Public Class frmPreview4
         Dim i As Integer
         Dim tuki As Integer
         Dim pos As Integer
-        Dim Dummy As String
 
         Cy = Currentp.Year
         Cm = Currentp.Month
@@ -287,8 +269,7 @@ Public Class frmPreview4
                 '日付を保存(後で印刷するため)
                 Me.DataDate(tuki) = y * 100 + i
                 'コンボボックスの表示
-                Dummy = y.ToString("0000") & "年" & i.ToString("00") & "月"
-                comboBox1.Items.Add(Dummy)
+                comboBox1.Items.Add(y.ToString("0000") & "年" & i.ToString("00") & "月")
                 If y = Cy And i = Cm Then
                     '指定された表示年月
                     pos = tuki
@@ -344,7 +325,7 @@ Public Class frmPreview4
         ' This splits the year*100+month code: Floor(/100) gives the year and Mod 100 gives the
         ' month (1–12).
         myear = Math.Floor(Me.DataDate(PrintingPage) / 100)
-        mmonth = Convert.ToInt32(Math.Floor(Me.DataDate(PrintingPage) Mod 100))
+        mmonth = Convert.ToInt32(Me.DataDate(PrintingPage) Mod 100)
 
         PrintOnePage(sender, e, myear, mmonth)
 
@@ -505,7 +486,7 @@ Public Class frmPreview4
         ' DrawString text in device units whatever the PageUnit.
         Dim gp As New Drawing2D.GraphicsPath
         If Me.printType = True Then
-            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left, Area.Top, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, Area, point)
         Else
             gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - xd, Area.Top - yd, Area.Width, Area.Height), point)
         End If
