@@ -138,10 +138,10 @@ Public Class Class1
         Else
             ' The first line is decoded as Shift_JIS and ReadLine drops its line ending. The
             ' header must then match exactly, with no extra spaces.
-            Dim sFname As String = MyRead.ReadLine()
+            Dim sLine As String = MyRead.ReadLine()
             MyRead.Close()
             MyRead.Dispose()
-            If sFname = "[らくらく血圧記録データファイル]" Then
+            If sLine = "[らくらく血圧記録データファイル]" Then
                 CheckFile = True
             Else
                 CheckFile = False
@@ -158,19 +158,19 @@ Public Class Class1
     ''' other value throws IndexOutOfRangeException.
     ''' </summary>
     Public Function MaxDays(iyear As Integer, imonth As Integer) As Integer
-        Dim aSyuku() As Integer = New Integer() {0, 31, 28, 31, 30, 31, 30, 31, 31, 30, 31, 30, 31}
+        Dim aDays() As Integer = New Integer() {0, 31, 28, 31, 30, 31, 30, 31, 31, 30, 31, 30, 31}
         If iyear Mod 4 = 0 Then
             ' Gregorian leap rule: 2024 and 2000 give February 29 days, 1900 gives 28.
             If iyear Mod 100 <> 0 OrElse iyear Mod 400 = 0 Then
-                aSyuku(2) = 29
+                aDays(2) = 29
             End If
         Else
             If iyear Mod 400 = 0 Then
-                aSyuku(2) = 29
+                aDays(2) = 29
             End If
 
         End If
-        Return aSyuku(imonth)
+        Return aDays(imonth)
     End Function
 #End Region
 

@@ -135,8 +135,8 @@ Public Class Graph1
         mmonth = Convert.ToInt16(comboBox1.Text.Substring(5, 2))
 
         'その月の日数を求める
-        Dim h3 As New Class1
-        maxcount = h3.MaxDays(myear, mmonth)   'その月の日数
+        Dim cls As New Class1
+        maxcount = cls.MaxDays(myear, mmonth)   'その月の日数
         'その月の測定結果を取得する
         'まずは、該当する月の最初の日を求める
         Dim firstday As String
@@ -221,7 +221,7 @@ Public Class Graph1
 
         'グラフ枠とかきず
         Dim xikizami As Integer
-        Dim gyaku As Integer = 0
+        Dim ykizami As Integer = 0
         Dim p As New Pen(Color.Black, 1)
         p.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
         g.DrawRectangle(Pens.Black, x0, y0, lenx, leny)
@@ -245,9 +245,9 @@ Public Class Graph1
             Dim kizamisu As Integer = 20
             Dim kizami As Integer
             ' 400 / 20 gives 20 px per 10 mmHg.
-            gyaku = leny / kizamisu
+            ykizami = leny / kizamisu
             For i = 1 To kizamisu - 1
-                kizami = i * gyaku + y0
+                kizami = i * ykizami + y0
                 If (i Mod 5) = 0 Then
                     g.DrawLine(Pens.Black, x0, kizami, x1, kizami)
                 Else
@@ -257,9 +257,9 @@ Public Class Graph1
             Dim yy As Integer
             ' These are the reference lines at 85 and 135 mmHg, drawn 35 and 85 steps above the 50
             ' mmHg floor.
-            yy = y1 - 35 * gyaku / 10
+            yy = y1 - 35 * ykizami / 10
             g.DrawLine(New Pen(Color.DarkViolet, 3), x0, yy, x1, yy)   '基準の表示
-            yy = y1 - 85 * gyaku / 10
+            yy = y1 - 85 * ykizami / 10
             g.DrawLine(New Pen(Color.DarkViolet, 3), x0, yy, x1, yy)   '基準の表示
 
             'データの結びの線を描くための定義
@@ -275,7 +275,7 @@ Public Class Graph1
                 xx = x0 + date1LowDay(i) * xkizami - xkizami / 2
                 ' The frame bottom is 50 mmHg and the top is 250. For example, 135 gives 490 - 85
                 ' * 20 / 10 = 320. Values outside 50-250 fall outside the frame.
-                yy = y1 - (date1LowData(i) - 50) * gyaku / 10
+                yy = y1 - (date1LowData(i) - 50) * ykizami / 10
                 ' Blue marks series 1 (午前) and red marks series 2 (午後), matching the legend drawn
                 ' at the end.
                 g.FillEllipse(Brushes.Blue, xx - 4, yy - 4, 8, 8)
@@ -284,21 +284,21 @@ Public Class Graph1
             'Low2
             For i = 0 To count2Low - 1
                 xx = x0 + date2LowDay(i) * xkizami - xkizami / 2
-                yy = y1 - (date2LowData(i) - 50) * gyaku / 10
+                yy = y1 - (date2LowData(i) - 50) * ykizami / 10
                 g.FillEllipse(Brushes.Red, xx - 4, yy - 4, 8, 8)
                 date2LowPoint(i) = New Point(xx, yy)
             Next
             'High1
             For i = 0 To count1High - 1
                 xx = x0 + date1HighDay(i) * xkizami - xkizami / 2
-                yy = y1 - (date1HighData(i) - 50) * gyaku / 10
+                yy = y1 - (date1HighData(i) - 50) * ykizami / 10
                 g.FillEllipse(Brushes.Blue, xx - 4, yy - 4, 8, 8)
                 date1HighPoint(i) = New Point(xx, yy)
             Next
             'High2
             For i = 0 To count2High - 1
                 xx = x0 + date2HighDay(i) * xkizami - xkizami / 2
-                yy = y1 - (date2HighData(i) - 50) * gyaku / 10
+                yy = y1 - (date2HighData(i) - 50) * ykizami / 10
                 g.FillEllipse(Brushes.Red, xx - 4, yy - 4, 8, 8)
                 date2HighPoint(i) = New Point(xx, yy)
             Next
@@ -320,13 +320,13 @@ Public Class Graph1
                 g.DrawLines(New Pen(Color.Red, 2), date2HighPoint)
             End If
             '目盛の数字
-            g.DrawString("50", New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - gyaku, 50, gyaku * 2), dtformat)
-            g.DrawString("85", New Font(FontName, 12, FontStyle.Bold), Brushes.DarkViolet, New Rectangle(10, y1 - 35 * gyaku / 10 - gyaku, 50, gyaku * 2), dtformat)
-            g.DrawString("100", New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - 50 * gyaku / 10 - gyaku, 50, gyaku * 2), dtformat)
-            g.DrawString("135", New Font(FontName, 12, FontStyle.Bold), Brushes.DarkViolet, New Rectangle(10, y1 - 85 * gyaku / 10 - gyaku, 50, gyaku * 2), dtformat)
-            g.DrawString("150", New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - 100 * gyaku / 10 - gyaku, 50, gyaku * 2), dtformat)
-            g.DrawString("200", New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - 150 * gyaku / 10 - gyaku, 50, gyaku * 2), dtformat)
-            g.DrawString("250", New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - 200 * gyaku / 10 - gyaku, 50, gyaku * 2), dtformat)
+            g.DrawString("50", New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - ykizami, 50, ykizami * 2), dtformat)
+            g.DrawString("85", New Font(FontName, 12, FontStyle.Bold), Brushes.DarkViolet, New Rectangle(10, y1 - 35 * ykizami / 10 - ykizami, 50, ykizami * 2), dtformat)
+            g.DrawString("100", New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - 50 * ykizami / 10 - ykizami, 50, ykizami * 2), dtformat)
+            g.DrawString("135", New Font(FontName, 12, FontStyle.Bold), Brushes.DarkViolet, New Rectangle(10, y1 - 85 * ykizami / 10 - ykizami, 50, ykizami * 2), dtformat)
+            g.DrawString("150", New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - 100 * ykizami / 10 - ykizami, 50, ykizami * 2), dtformat)
+            g.DrawString("200", New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - 150 * ykizami / 10 - ykizami, 50, ykizami * 2), dtformat)
+            g.DrawString("250", New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - 200 * ykizami / 10 - ykizami, 50, ykizami * 2), dtformat)
             g.DrawString("(mmHg)", New Font(FontName, 12), Brushes.Black, New Rectangle(0, 60, 65, 20), dtformat)
             dtformat.Alignment = StringAlignment.Near
             dtformat.Alignment = StringAlignment.Center
@@ -337,9 +337,9 @@ Public Class Graph1
             Dim kizamisu As Integer = 10
             Dim kizami As Integer
             ' 400 / 10 gives 40 px per 10 beats, so the frame spans 0-100 per minute.
-            gyaku = leny / kizamisu
+            ykizami = leny / kizamisu
             For i = 1 To kizamisu - 1
-                kizami = i * gyaku + y0
+                kizami = i * ykizami + y0
                 If (i Mod 5) = 0 Then
                     g.DrawLine(Pens.Black, x0, kizami, x1, kizami)
                 Else
@@ -355,14 +355,14 @@ Public Class Graph1
             For i = 0 To count1Palse - 1
                 xx = x0 + date1PalseDay(i) * xkizami - xkizami / 2
                 ' Pulse has no offset: 72 gives 490 - 72 * 40 / 10 = 202.
-                yy = y1 - date1PalseData(i) * gyaku / 10
+                yy = y1 - date1PalseData(i) * ykizami / 10
                 g.FillEllipse(Brushes.Blue, xx - 4, yy - 4, 8, 8)
                 date1PalsePoint(i) = New Point(xx, yy)
             Next
             'Palse2
             For i = 0 To count2Palse - 1
                 xx = x0 + date2PalseDay(i) * xkizami - xkizami / 2
-                yy = y1 - date2PalseData(i) * gyaku / 10
+                yy = y1 - date2PalseData(i) * ykizami / 10
                 g.FillEllipse(Brushes.Red, xx - 4, yy - 4, 8, 8)
                 date2PalsePoint(i) = New Point(xx, yy)
             Next
@@ -377,7 +377,7 @@ Public Class Graph1
             End If
             '目盛の数字
             For i = 0 To 100 Step 10
-                g.DrawString(i.ToString, New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - i * gyaku / 10 - gyaku, 50, gyaku * 2), dtformat)
+                g.DrawString(i.ToString, New Font(FontName, 12), Brushes.Black, New Rectangle(10, y1 - i * ykizami / 10 - ykizami, 50, ykizami * 2), dtformat)
             Next
             g.DrawString("(回/分)", New Font(FontName, 12), Brushes.Black, New Rectangle(0, 40, 65, 20), dtformat)
             dtformat.Alignment = StringAlignment.Near
@@ -390,10 +390,10 @@ Public Class Graph1
             'x軸の日付の文字を書く
             Dim xs As Integer = x0 + (i - 1) * xkizami - xkizami * 2 + xkizami / 2
             ' Days for which CheckDate is true get a red label.
-            If (h3.CheckDate(New Date(myear, mmonth, i))) Then   '祝日
-                g.DrawString(i.ToString, New Font(FontName, 12, FontStyle.Underline), Brushes.Red, New Rectangle(xs, y1 + 5, xkizami * 4, gyaku * 2), dtformat)
+            If (cls.CheckDate(New Date(myear, mmonth, i))) Then   '祝日
+                g.DrawString(i.ToString, New Font(FontName, 12, FontStyle.Underline), Brushes.Red, New Rectangle(xs, y1 + 5, xkizami * 4, ykizami * 2), dtformat)
             Else
-                g.DrawString(i.ToString, New Font(FontName, 12, FontStyle.Underline), Brushes.Black, New Rectangle(xs, y1 + 5, xkizami * 4, gyaku * 2), dtformat)
+                g.DrawString(i.ToString, New Font(FontName, 12, FontStyle.Underline), Brushes.Black, New Rectangle(xs, y1 + 5, xkizami * 4, ykizami * 2), dtformat)
             End If
         Next
 

@@ -442,13 +442,13 @@ Public Class frmPreview2
     ''' </summary>
     Private Sub DrawString(ByVal moji As String, _
         ByVal FontStyle As Font, ByVal ColorStyle As Brush, _
-        ByVal Area As RectangleF, ByVal point As StringFormat, _
+        ByVal Area As RectangleF, ByVal format As StringFormat, _
         ByVal e As Printing.PrintPageEventArgs)
         Dim gp As New Drawing2D.GraphicsPath
         If printType = True Then
-            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, Area, point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, Area, format)
         Else
-            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - xd, Area.Top - yd, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - xd, Area.Top - yd, Area.Width, Area.Height), format)
         End If
         e.Graphics.FillPath(ColorStyle, gp)
         gp.Dispose()

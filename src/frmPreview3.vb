@@ -115,7 +115,7 @@ Public Class frmPreview3
         Me.Cursor = Cursors.WaitCursor
         Me.Enabled = False
 
-        Dim MyDate As New Class1()
+        Dim dateUtil As New Class1()
 
         Dim pyear, pmonth, pDay As Integer
         Dim curYear, curMonth As String
@@ -126,7 +126,7 @@ Public Class frmPreview3
         pyear = Convert.ToInt16(Me.comboBox1.Text.Substring(0, 4))
         pmonth = Convert.ToInt16(Me.comboBox1.Text.Substring(5, 2))
 
-        pDay = MyDate.MaxDays(pyear, pmonth)
+        pDay = dateUtil.MaxDays(pyear, pmonth)
 
         curYear = pyear.ToString("0000")
         curMonth = pmonth.ToString("00")
@@ -513,8 +513,8 @@ Public Class frmPreview3
 
         Dim lowPt1(nDatalow1 - 1) As PointF
         Dim lowPt2(nDatalow2 - 1) As PointF
-        Dim recPt1(nDatahigh1 - 1) As PointF
-        Dim recPt2(nDatahigh2 - 1) As PointF
+        Dim highPt1(nDatahigh1 - 1) As PointF
+        Dim highPt2(nDatahigh2 - 1) As PointF
 
         Dim xp, yp As Single
 
@@ -551,9 +551,9 @@ Public Class frmPreview3
             yp = 140 - ((highData1(i, 1) - 50) * yPitch * 0.1F)
             Me.FillEllipse(Brushes.Blue, xp - 1, yp - 1, 2, 2, e)
             If Me.printType Then
-                recPt1(i) = New PointF(xp, yp)
+                highPt1(i) = New PointF(xp, yp)
             Else
-                recPt1(i) = New PointF(xp - xd, yp - yd)
+                highPt1(i) = New PointF(xp - xd, yp - yd)
             End If
         Next
         For i As Integer = 0 To nDatahigh2 - 1
@@ -561,9 +561,9 @@ Public Class frmPreview3
             yp = 140 - ((highData2(i, 1) - 50) * yPitch * 0.1F)
             Me.FillEllipse(Brushes.Red, xp - 1, yp - 1, 2, 2, e)
             If Me.printType Then
-                recPt2(i) = New PointF(xp, yp)
+                highPt2(i) = New PointF(xp, yp)
             Else
-                recPt2(i) = New PointF(xp - xd, yp - yd)
+                highPt2(i) = New PointF(xp - xd, yp - yd)
             End If
         Next
 
@@ -572,14 +572,14 @@ Public Class frmPreview3
         If lowPt1.Length > 1 Then
             e.Graphics.DrawLines(New Pen(Color.Blue, 0.75), lowPt1)
         End If
-        If recPt1.Length > 1 Then
-            e.Graphics.DrawLines(New Pen(Color.Blue, 0.75), recPt1)
+        If highPt1.Length > 1 Then
+            e.Graphics.DrawLines(New Pen(Color.Blue, 0.75), highPt1)
         End If
         If lowPt2.Length > 1 Then
             e.Graphics.DrawLines(New Pen(Color.Red, 0.75), lowPt2)
         End If
-        If recPt2.Length > 1 Then
-            e.Graphics.DrawLines(New Pen(Color.Red, 0.75), recPt2)
+        If highPt2.Length > 1 Then
+            e.Graphics.DrawLines(New Pen(Color.Red, 0.75), highPt2)
         End If
 
         stringF.Alignment = StringAlignment.Center
@@ -681,12 +681,12 @@ Public Class frmPreview3
     ''' printType is False. Text is added to a GraphicsPath at the font's size in millimetres and
     ''' filled, because libgdiplus places DrawString text in device units whatever the PageUnit.
     ''' </summary>
-    Private Sub DrawString(moji As String, FontStyle As Font, ColorStyle As Brush, Area As RectangleF, point As StringFormat, e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub DrawString(moji As String, FontStyle As Font, ColorStyle As Brush, Area As RectangleF, format As StringFormat, e As System.Drawing.Printing.PrintPageEventArgs)
         Dim gp As New Drawing2D.GraphicsPath
         If Me.printType Then
-            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, Area, point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, Area, format)
         Else
-            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - Me.xd, Area.Top - Me.yd, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - Me.xd, Area.Top - Me.yd, Area.Width, Area.Height), format)
         End If
         e.Graphics.FillPath(ColorStyle, gp)
         gp.Dispose()

@@ -478,7 +478,7 @@ Public Class frmPreview4
     End Sub
     '--------------------------------------------------------------------------------
     '文字を描画する
-    Private Sub DrawString(ByVal moji As String, ByVal FontStyle As Font, ByVal ColorStyle As Brush, ByVal Area As RectangleF, ByVal point As StringFormat, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub DrawString(ByVal moji As String, ByVal FontStyle As Font, ByVal ColorStyle As Brush, ByVal Area As RectangleF, ByVal format As StringFormat, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         ' When printType is True the text is drawn at the given millimetre position. When it is
         ' False it is shifted left and up by the hard margins so the printed sheet matches the
         ' preview. The other draw helpers follow the same rule. The text is added to a
@@ -486,9 +486,9 @@ Public Class frmPreview4
         ' DrawString text in device units whatever the PageUnit.
         Dim gp As New Drawing2D.GraphicsPath
         If Me.printType = True Then
-            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, Area, point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, Area, format)
         Else
-            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - xd, Area.Top - yd, Area.Width, Area.Height), point)
+            gp.AddString(moji, FontStyle.FontFamily, FontStyle.Style, FontStyle.SizeInPoints * 25.4F / 72, New RectangleF(Area.Left - xd, Area.Top - yd, Area.Width, Area.Height), format)
         End If
         e.Graphics.FillPath(ColorStyle, gp)
         gp.Dispose()
