@@ -597,7 +597,7 @@ Public Class frmPreview3
         '縦横比1:2で名枠
 
         xPitch = xWidth / 31
-        Me.RectAngle(New Pen(Color.Black, 0.25), 15, 170, xPitch * pDay, 90, e)
+        Me.RectAngle(New Pen(Color.Black, 0.25), 15, 170, xPitch * pDay, yWidth, e)
 
         '縦の罫線
         For i As Integer = 1 To pDay - 1
